@@ -346,6 +346,7 @@ Public Class Form1
     End Sub
     Private Sub writelog(ByVal logstr As String)
         If EnableLogs Then
+            IO.File.AppendAllText(logstartappathfile, usercomp & logstr & vbCrLf)
         End If
     End Sub
     Private Sub writestatus(ByVal status As String)
