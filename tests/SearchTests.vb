@@ -27,10 +27,7 @@ Public Class SearchTests
 
     <Fact>
     Public Sub StopEndsTheSearchAndEnablesStartAgain()
-        FreshSettings()
-        Dim form As Form1 = Start()
-        form.TextBox1.Text = Documents()
-        form.TextBox2.Text = "needle"
+        Dim form As Form1 = Prepare(Documents())
         form.Button1.PerformClick()
         Assert.False(form.Button1.Enabled)
         form.Button2.PerformClick()
@@ -43,12 +40,9 @@ Public Class SearchTests
     Public Sub ReadErrorsAreLoggedWhenLogsAreOn()
         Dim dir As String = TempDir()
         File.WriteAllText(Path.Combine(dir, "broken.doc"), "not a compound file")
-        FreshSettings()
-        Dim form As Form1 = Start()
+        Dim form As Form1 = Prepare(dir)
         form.EnableLogs = True
         form.logstartappathfile = Path.Combine(dir, "error.txt")
-        form.TextBox1.Text = dir
-        form.TextBox2.Text = "needle"
         form.Button1.PerformClick()
         PumpUntil(Function() File.Exists(form.logstartappathfile))
         Assert.Contains(Path.Combine(dir, "broken.doc") & " read error: ", File.ReadAllText(form.logstartappathfile))
