@@ -64,9 +64,10 @@ int GetPrivateProfileStringA(const char *section, const char *key, const char *d
     const char *sect, *end, *line = text ? find(text, section, key, &sect, &end) : NULL;
     const char *value = line ? line + strlen(key) + 1 : (def ? def : "");
     size_t n = line ? linelen(value) : strlen(value);
-    if (size <= 0) n = 0;
-    else if (n > (size_t)size - 1) n = size - 1;
-    if (size > 0) {
+    if (size <= 0) {
+        n = 0;
+    } else {
+        if (n > (size_t)size - 1) n = size - 1;
         memcpy(buf, value, n);
         buf[n] = 0;
     }

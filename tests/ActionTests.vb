@@ -1,6 +1,5 @@
 Public Class ActionTests
-    Private Shared Function FoundDoc(ByRef dir As String) As Form1
-        dir = Documents()
+    Private Shared Function FoundDoc(ByVal dir As String) As Form1
         Dim form As Form1 = Search(dir)
         form.DataGridView1.CurrentCell = Row(form, "words.doc").Cells(0)
         Return form
@@ -8,7 +7,7 @@ Public Class ActionTests
 
     <Fact>
     Public Sub CopyPutsTheSelectedFilesOnTheClipboard()
-        Dim dir As String = Nothing
+        Dim dir As String = Documents()
         Dim form As Form1 = FoundDoc(dir)
         form.Copy.PerformClick()
         Assert.Equal({Path.Combine(dir, "words.doc")}, Clipboard.GetFileDropList().Cast(Of String))
@@ -16,7 +15,7 @@ Public Class ActionTests
 
     <Fact>
     Public Sub MovePutsTheFilesWithTheMoveEffect()
-        Dim dir As String = Nothing
+        Dim dir As String = Documents()
         Dim form As Form1 = FoundDoc(dir)
         form.Move.PerformClick()
         Assert.Equal({Path.Combine(dir, "words.doc")}, Clipboard.GetFileDropList().Cast(Of String))
@@ -25,7 +24,7 @@ Public Class ActionTests
 
     <Fact>
     Public Sub DeleteRemovesOnlyTheSelectedFile()
-        Dim dir As String = Nothing
+        Dim dir As String = Documents()
         Dim form As Form1 = FoundDoc(dir)
         form.Delete.PerformClick()
         Assert.False(File.Exists(Path.Combine(dir, "words.doc")))

@@ -65,11 +65,8 @@ Module Ui
         form.Button1.PerformClick()
         PumpUntil(Function() form.TextBox3.Text.StartsWith("Поиск окончен"))
         ' The batches of each folder are read on their own threads, which may still add rows.
-        Dim until As Date = Now.AddSeconds(2)
-        While Now < until
-            Application.DoEvents()
-            Thread.Sleep(20)
-        End While
+        Dim settled As Date = Now.AddSeconds(2)
+        PumpUntil(Function() Now >= settled)
         Return form
     End Function
 
