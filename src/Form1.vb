@@ -51,9 +51,9 @@ Public Class Form1
         For Each d In docs
             ' Directory.GetFiles treats a three-letter extension in the pattern as a prefix, so
             ' "*.doc" also returns ".docx" files and "*.xls" also returns ".xlsx". This filter
-            ' keeps only names that end exactly in ".doc" or ".xls", so files are not scanned
+            ' keeps only names that end in ".doc" or ".xls", in any case, so files are not scanned
             ' twice when both masks are on.
-            If d.EndsWith(".doc") Or d.EndsWith(".xls") Then
+            If d.ToLower.EndsWith(".doc") Or d.ToLower.EndsWith(".xls") Then
                 Array.Resize(out, ctr + 1)
                 out.SetValue(d, ctr)
                 ctr = ctr + 1
@@ -166,7 +166,7 @@ Public Class Form1
             TextBox2.Text = TextBox2.Text & ftext & ","
         Next
         ' Removes the trailing comma added by the loop.
-        TextBox2.Text = Mid(TextBox2.Text, 1, TextBox2.Text.Length - 1)
+        If TextBox2.Text <> "" Then TextBox2.Text = Mid(TextBox2.Text, 1, TextBox2.Text.Length - 1)
         RichTextBox1.Text = "Выберите найденный файл, для просмотра содержимого..."
     End Sub
 
@@ -218,6 +218,7 @@ Public Class Form1
         Else
             searchpathsArr.Add(SearchInPath)
         End If
+        Dim workers As New List(Of Thread)
         Dim searchThread As New Thread(Sub()
                                            For Each drive As String In searchpathsArr
                                                If break = True Then
@@ -248,6 +249,7 @@ Public Class Form1
                                                                          If Results.Length <> 0 Then
                                                                              Dim worker As New Thread(AddressOf start2_forall) With {.IsBackground = True}
                                                                              worker.Start(Results)
+                                                                             workers.Add(worker)
                                                                          End If
                                                                      End Sub)
                                                Catch ex As Exception
@@ -257,6 +259,9 @@ Public Class Form1
                                                    Catch
                                                    End Try
                                                End Try
+                                           Next
+                                           For Each worker In workers
+                                               worker.Join()
                                            Next
                                            Button1.Invoke(New Action(Sub()
                                                                          Button1.Enabled = True
@@ -362,6 +367,7 @@ Public Class Form1
             ' The text is lower-cased once and returned that way, so .rtf previews show lower-case
             ' text while other formats keep their case.
             data = rtb.Text.ToLower
+            rtb.Dispose()
             rtb = Nothing
             For Each ftext In FindTexts
                 If InStr(data, ftext.ToLower) > 0 Then
@@ -605,10 +611,10 @@ Public Class Form1
             IniResult = GetPrivateProfileString("FindText", "Text", "", IniVal, 255, Sets)
             IniVal = Strings.Left(IniVal, IniResult)
             ' Words are split on "," with no trimming, so "cat, dog" stores " dog" with a leading
-            ' space. An empty piece matches every non-empty text, because InStr returns 1 for an
-            ' empty search string. Empty pieces come from an empty value, from "a,,b" or from a
-            ' trailing comma.
+            ' space. Empty pieces, from an empty value, from "a,,b" or from a trailing comma, are
+            ' skipped, because InStr returns 1 for an empty search string and would match any text.
             For Each ftext In Split(IniVal.ToString, ",")
+                If ftext = "" Then Continue For
                 ' Words are stored lower-cased and the FindText functions lower-case the text
                 ' before using InStr. Matching is therefore a case-insensitive substring test:
                 ' "cat" also matches "Catalog".
@@ -739,11 +745,11 @@ Public Class Form1
         '############ Открываем ##############
         Dim sel As Integer = 0
         Dim paths As New ArrayList
-        ' One path is added per selected cell, not per row, so a row with several selected cells
-        ' appears several times. The other menu actions and the double-click handler collect paths
-        ' the same way.
+        ' Each selected cell gives its row's path once, so a row with several selected cells is
+        ' handled once. The other menu actions and the double-click handler collect paths the same
+        ' way.
         For sel = 0 To DataGridView1.SelectedCells.Count - 1
-            paths.Add(DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString)
+            If Not paths.Contains(DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString) Then paths.Add(DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString)
         Next
         For Each path As String In paths
             ' Opening a file path starts the program associated with its type.
@@ -755,7 +761,7 @@ Public Class Form1
         Dim sel As Integer = 0
         Dim paths As New ArrayList
         For sel = 0 To DataGridView1.SelectedCells.Count - 1
-            paths.Add(DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString)
+            If Not paths.Contains(DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString) Then paths.Add(DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString)
         Next
         Dim files As New System.Collections.Specialized.StringCollection()
         For Each path As String In paths
@@ -768,7 +774,7 @@ Public Class Form1
         Dim sel As Integer = 0
         Dim paths As New ArrayList
         For sel = 0 To DataGridView1.SelectedCells.Count - 1
-            paths.Add(DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString)
+            If Not paths.Contains(DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString) Then paths.Add(DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString)
         Next
         Dim files As New System.Collections.Specialized.StringCollection()
         For Each path As String In paths
@@ -795,7 +801,7 @@ Public Class Form1
         Dim sel As Integer = 0
         Dim paths As New ArrayList
         For sel = 0 To DataGridView1.SelectedCells.Count - 1
-            paths.Add(DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString)
+            If Not paths.Contains(DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString) Then paths.Add(DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString)
         Next
         Dim files As New System.Collections.Specialized.StringCollection()
         For Each path As String In paths
@@ -810,7 +816,7 @@ Public Class Form1
         Dim sel As Integer = 0
         Dim paths As New ArrayList
         For sel = 0 To DataGridView1.SelectedCells.Count - 1
-            paths.Add(DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString)
+            If Not paths.Contains(DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString) Then paths.Add(DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString)
         Next
         For Each path As String In paths
             Process.Start(path)

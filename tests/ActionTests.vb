@@ -26,6 +26,9 @@ Public Class ActionTests
     Public Sub DeleteRemovesOnlyTheSelectedFile()
         Dim dir As String = Documents()
         Dim form As Form1 = FoundDoc(dir)
+        For Each cell As DataGridViewCell In Row(form, "words.doc").Cells
+            cell.Selected = True
+        Next
         form.Delete.PerformClick()
         Assert.False(File.Exists(Path.Combine(dir, "words.doc")))
         Assert.True(File.Exists(Path.Combine(dir, "words.xls")))

@@ -10,6 +10,19 @@ Public Class SearchTests
         Assert.Equal(expected, rows.Select(Function(r) CStr(r.Cells("folder").Value)).OrderBy(Function(p) p))
         Assert.All(rows, Sub(r) Assert.Equal("needle,here", r.Cells("texts").Value))
         Assert.Equal(New FileInfo(Path.Combine(dir, "words.doc")).Length, Row(form, "words.doc").Cells("filesize").Value)
+        ' Mono lists files case-sensitively, so the upper-case names go to the filter directly.
+        Assert.Equal({"A.DOC", "b.xls"}, form.docxls({"A.DOC", "b.xls", "c.docx"}))
+    End Sub
+
+    <Fact>
+    Public Sub EndCountWaitsForEveryReadingThread()
+        Dim dir As String = TempDir()
+        For i = 1 To 50
+            File.WriteAllText(Path.Combine(dir, i & ".txt"), "needle")
+        Next
+        Dim form As Form1 = Search(dir)
+        Assert.Equal(50, form.DataGridView1.Rows.Count)
+        Assert.EndsWith(":50", form.TextBox3.Text)
     End Sub
 
     <Fact>

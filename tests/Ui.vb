@@ -50,23 +50,23 @@ Module Ui
         Return dir
     End Function
 
-    ''' <summary>A form on new settings with the folder and the words typed in, as a user does.</summary>
+    ''' <summary>
+    ''' A form on new settings with the folder and the words typed in, as a user does, with a
+    ''' trailing comma that must not match every file.
+    ''' </summary>
     Function Prepare(ByVal folder As String) As Form1
         FreshSettings()
         Dim form As Form1 = Start()
         form.TextBox1.Text = folder
-        form.TextBox2.Text = "needle,here"
+        form.TextBox2.Text = "needle,here,"
         Return form
     End Function
 
-    ''' <summary>Searches folder for the words and waits for the end of the search.</summary>
+    ''' <summary>Searches folder for the words and waits for the end of the search and its reading threads.</summary>
     Function Search(ByVal folder As String) As Form1
         Dim form As Form1 = Prepare(folder)
         form.Button1.PerformClick()
         PumpUntil(Function() form.TextBox3.Text.StartsWith("Поиск окончен"))
-        ' The batches of each folder are read on their own threads, which may still add rows.
-        Dim settled As Date = Now.AddSeconds(2)
-        PumpUntil(Function() Now >= settled)
         Return form
     End Function
 
