@@ -749,7 +749,8 @@ Public Class Form1
         ' handled once. The other menu actions and the double-click handler collect paths the same
         ' way.
         For sel = 0 To DataGridView1.SelectedCells.Count - 1
-            If Not paths.Contains(DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString) Then paths.Add(DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString)
+            Dim selpath As String = DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString
+            If Not paths.Contains(selpath) Then paths.Add(selpath)
         Next
         For Each path As String In paths
             ' Opening a file path starts the program associated with its type.
@@ -761,7 +762,8 @@ Public Class Form1
         Dim sel As Integer = 0
         Dim paths As New ArrayList
         For sel = 0 To DataGridView1.SelectedCells.Count - 1
-            If Not paths.Contains(DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString) Then paths.Add(DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString)
+            Dim selpath As String = DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString
+            If Not paths.Contains(selpath) Then paths.Add(selpath)
         Next
         Dim files As New System.Collections.Specialized.StringCollection()
         For Each path As String In paths
@@ -774,7 +776,8 @@ Public Class Form1
         Dim sel As Integer = 0
         Dim paths As New ArrayList
         For sel = 0 To DataGridView1.SelectedCells.Count - 1
-            If Not paths.Contains(DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString) Then paths.Add(DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString)
+            Dim selpath As String = DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString
+            If Not paths.Contains(selpath) Then paths.Add(selpath)
         Next
         Dim files As New System.Collections.Specialized.StringCollection()
         For Each path As String In paths
@@ -801,7 +804,8 @@ Public Class Form1
         Dim sel As Integer = 0
         Dim paths As New ArrayList
         For sel = 0 To DataGridView1.SelectedCells.Count - 1
-            If Not paths.Contains(DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString) Then paths.Add(DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString)
+            Dim selpath As String = DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString
+            If Not paths.Contains(selpath) Then paths.Add(selpath)
         Next
         Dim files As New System.Collections.Specialized.StringCollection()
         For Each path As String In paths
@@ -816,7 +820,8 @@ Public Class Form1
         Dim sel As Integer = 0
         Dim paths As New ArrayList
         For sel = 0 To DataGridView1.SelectedCells.Count - 1
-            If Not paths.Contains(DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString) Then paths.Add(DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString)
+            Dim selpath As String = DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString
+            If Not paths.Contains(selpath) Then paths.Add(selpath)
         Next
         For Each path As String In paths
             Process.Start(path)
