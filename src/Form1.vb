@@ -1,14 +1,8 @@
 Imports System.IO
-Imports System.Security.AccessControl
-Imports System.Collections.Specialized
-Imports System.ComponentModel
-Imports System.Data.OleDb
 Imports System.Xml
 Imports MultiTextFinder.DesktopSearch1
-Imports MultiTextFinder.Form1
 Imports System.Threading
 Imports ICSharpCode.SharpZipLib.Zip
-Imports System.ComponentModel.Design
 
 Public Class Form1
     Private Sets As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\MultiTextFinder\sets.ini"
@@ -38,8 +32,6 @@ Public Class Form1
     Public datatableErr As DataTable
     Public rowVals(1) As Object
     Public break As Boolean
-    Private contentTypes As Stream
-    Private xmlDoc As XmlDocument = New XmlDocument()
     Public logstartappathfile As String = System.Windows.Forms.Application.StartupPath & "\error.txt"
     Public statusfile As String = System.Windows.Forms.Application.StartupPath & "\status.txt"
     Public usercomp As String = Environment.UserName & "(" & System.Net.Dns.GetHostName() & "): "
