@@ -83,7 +83,7 @@ Public Class Form1
             ' is skipped without a message.
             For Each path In IO.Directory.GetDirectories(Folder)
                 Search(path, "*.txt", Callback)
-                NowPath = path.ToString
+                NowPath = path
                 TextBox3.Invoke(New Action(Sub()
                                                TextBox3.Text = path
                                            End Sub))
@@ -117,7 +117,6 @@ Public Class Form1
         ' back.
         OptionsInit()
         If SilentMode Then
-            Dim ComputerLogPath As String = Application.StartupPath & "\" & System.Net.Dns.GetHostName() & "(" & Environment.UserName & ")"
             Try
                 IO.Directory.CreateDirectory(MoveToPath)
                 IO.File.Delete(MoveToPath & "\" & "!Report.txt")
@@ -139,7 +138,7 @@ Public Class Form1
                 ' are stripped and the path is made absolute, and an invalid path switches back to
                 ' all drives. Setting TextBox1 also saves the path to the ini.
                 Try
-                    TextBox1.Text = Path.GetFullPath(Replace(CommandLines(1), Chr(34), ""))
+                    TextBox1.Text = Path.GetFullPath(Replace(CommandLines(1), ControlChars.Quote, ""))
                 Catch ex As Exception
                     CheckBox1.Checked = True
                 End Try
@@ -247,7 +246,7 @@ Public Class Form1
                                                Catch ex As Exception
 
                                                    Try
-                                                       writelog(drive.ToString & " scan error: " & ex.ToString)
+                                                       writelog(drive & " scan error: " & ex.ToString)
                                                    Catch
                                                    End Try
                                                End Try
@@ -279,8 +278,6 @@ Public Class Form1
             Thread.CurrentThread.Abort()
         End If
         Dim rus As String = ""
-        Dim threads As Integer = 0
-        Dim no As Integer = 0
         For Each foundfile As String In FoundFilesMask_ForAll
             If break = True Then
                 Button1.Invoke(New Action(Sub()
@@ -289,10 +286,8 @@ Public Class Form1
                 Thread.CurrentThread.Abort()
             End If
             Try
-                threads = threads + 1
                 Dim extension As String = System.IO.Path.GetExtension(foundfile)
                 Dim fileName As String = Path.GetFileNameWithoutExtension(foundfile)
-                Dim f
                 Dim filepath As String = Path.GetFullPath(foundfile)
                 rus = ""
                 For Each w In FindTexts
@@ -317,19 +312,16 @@ Public Class Form1
                     Dim txtarr() As String = Split(rus, "<!^@!>")
                     rus = txtarr(0)
                 End If
-1:
                 If rus <> "" Then
-                    no = no + 1
                     ' Drops the trailing comma: "cat,dog," becomes "cat,dog".
                     rus = Mid(rus, 1, rus.Length - 1)
                     DataGridView1.Invoke(New Action(Sub()
-                                                        f = My.Computer.FileSystem.GetFileInfo(foundfile)
                                                         ' Values are added by position and must follow the
                                                         ' designer column order: foundfile, texts, folder,
                                                         ' filedate, filesize. The "folder" column holds the
                                                         ' full path, and the context-menu actions and the
                                                         ' preview read it back by that name.
-                                                        DataGridView1.Rows.Add(fileName & extension, rus, filepath, File.GetLastWriteTime(foundfile), f.length)
+                                                        DataGridView1.Rows.Add(fileName & extension, rus, filepath, File.GetLastWriteTime(foundfile), My.Computer.FileSystem.GetFileInfo(foundfile).Length)
                                                     End Sub))
                 End If
             Catch ex As Exception
@@ -484,7 +476,7 @@ Public Class Form1
             ' cut short. The ANSI entry point converts through the system code page, so characters
             ' outside that code page are lost.
             IniVal = Strings.Left(IniVal, IniResult)
-            If IniVal.ToString = "1" Then
+            If IniVal = "1" Then
                 mdoc = True
                 allmasks = allmasks & " *.doc"
             Else
@@ -495,7 +487,7 @@ Public Class Form1
             IniVal = Space(255)
             IniResult = GetPrivateProfileString("Masks", "*.docx", "", IniVal, 255, Sets)
             IniVal = Strings.Left(IniVal, IniResult)
-            If IniVal.ToString = "1" Then
+            If IniVal = "1" Then
                 mdocx = True
                 allmasks = allmasks & " *.docx"
             Else
@@ -506,7 +498,7 @@ Public Class Form1
             IniVal = Space(255)
             IniResult = GetPrivateProfileString("Masks", "*.xls", "", IniVal, 255, Sets)
             IniVal = Strings.Left(IniVal, IniResult)
-            If IniVal.ToString = "1" Then
+            If IniVal = "1" Then
                 mxls = True
                 allmasks = allmasks & " *.xls"
             Else
@@ -517,7 +509,7 @@ Public Class Form1
             IniVal = Space(255)
             IniResult = GetPrivateProfileString("Masks", "*.xlsx", "", IniVal, 255, Sets)
             IniVal = Strings.Left(IniVal, IniResult)
-            If IniVal.ToString = "1" Then
+            If IniVal = "1" Then
                 mxlsx = True
                 allmasks = allmasks & " *.xlsx"
             Else
@@ -528,7 +520,7 @@ Public Class Form1
             IniVal = Space(255)
             IniResult = GetPrivateProfileString("Masks", "*.odt", "", IniVal, 255, Sets)
             IniVal = Strings.Left(IniVal, IniResult)
-            If IniVal.ToString = "1" Then
+            If IniVal = "1" Then
                 modt = True
                 allmasks = allmasks & " *.odt"
             Else
@@ -539,7 +531,7 @@ Public Class Form1
             IniVal = Space(255)
             IniResult = GetPrivateProfileString("Masks", "*.ods", "", IniVal, 255, Sets)
             IniVal = Strings.Left(IniVal, IniResult)
-            If IniVal.ToString = "1" Then
+            If IniVal = "1" Then
                 mods = True
                 allmasks = allmasks & " *.ods"
             Else
@@ -550,7 +542,7 @@ Public Class Form1
             IniVal = Space(255)
             IniResult = GetPrivateProfileString("Masks", "*.rtf", "", IniVal, 255, Sets)
             IniVal = Strings.Left(IniVal, IniResult)
-            If IniVal.ToString = "1" Then
+            If IniVal = "1" Then
                 mrtf = True
                 allmasks = allmasks & " *.rtf"
             Else
@@ -561,7 +553,7 @@ Public Class Form1
             IniVal = Space(255)
             IniResult = GetPrivateProfileString("Masks", "*.txt", "", IniVal, 255, Sets)
             IniVal = Strings.Left(IniVal, IniResult)
-            If IniVal.ToString = "1" Then
+            If IniVal = "1" Then
                 mtxt = True
                 allmasks = allmasks & " *.txt"
             Else
@@ -572,7 +564,7 @@ Public Class Form1
             IniVal = Space(255)
             IniResult = GetPrivateProfileString("Options", "SearchInAllDrives", "", IniVal, 255, Sets)
             IniVal = Strings.Left(IniVal, IniResult)
-            If IniVal.ToString = "1" Then
+            If IniVal = "1" Then
                 SearchInAllDrives = True
             Else
                 SearchInAllDrives = False
@@ -582,16 +574,16 @@ Public Class Form1
             IniVal = Space(255)
             IniResult = GetPrivateProfileString("Options", "SearchInPath", "", IniVal, 255, Sets)
             IniVal = Strings.Left(IniVal, IniResult)
-            If IniVal.ToString <> "" Then
-                SearchInPath = IniVal.ToString
+            If IniVal <> "" Then
+                SearchInPath = IniVal
             Else
                 SearchInPath = ""
             End If
 
-            If IniVal.ToString <> "" Then
+            If IniVal <> "" Then
                 ' Example: "D:\Docs" on host PC1 gives "D:\Docs\PC1". With no saved path, the
                 ' folder goes under the program folder instead.
-                MoveToPath = IniVal.ToString & "\" & System.Net.Dns.GetHostName()
+                MoveToPath = IniVal & "\" & System.Net.Dns.GetHostName()
             Else
                 MoveToPath = Application.StartupPath & "\" & System.Net.Dns.GetHostName()
             End If
@@ -605,7 +597,7 @@ Public Class Form1
             ' Words are split on "," with no trimming, so "cat, dog" stores " dog" with a leading
             ' space. Empty pieces, from an empty value, from "a,,b" or from a trailing comma, are
             ' skipped, because InStr returns 1 for an empty search string and would match any text.
-            For Each ftext In Split(IniVal.ToString, ",")
+            For Each ftext In Split(IniVal, ",")
                 If ftext = "" Then Continue For
                 ' Words are stored lower-cased and the FindText functions lower-case the text
                 ' before using InStr. Matching is therefore a case-insensitive substring test:
@@ -799,7 +791,6 @@ Public Class Form1
             Dim selpath As String = DataGridView1.Rows(DataGridView1.SelectedCells(sel).RowIndex).Cells("folder").Value.ToString
             If Not paths.Contains(selpath) Then paths.Add(selpath)
         Next
-        Dim files As New System.Collections.Specialized.StringCollection()
         For Each path As String In paths
             ' Files go to the Recycle Bin without asking for confirmation; a dialog appears only
             ' on error.
@@ -836,11 +827,7 @@ Public Class Form1
         Dim ext As String
         Try
             Dim foundfile As String = DataGridView1.Rows(DataGridView1.SelectedCells(0).RowIndex).Cells("folder").Value
-            Dim fileName As String
-            Dim filepath As String
             ext = Path.GetExtension(foundfile)
-            fileName = Path.GetFileNameWithoutExtension(foundfile)
-            filepath = Path.GetFullPath(foundfile)
             If ext.ToLower = ".odt" Or ext.ToLower = ".ods" Or ext.ToLower = ".docx" Or ext.ToLower = ".xlsx" Then
                 Output = FindTextOdt(foundfile, ext.ToLower)
                 ' A file that no longer matches or cannot be read returns "", so the split has one
