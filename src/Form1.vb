@@ -93,8 +93,9 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' The search thread started in start1 is a foreground thread, so closing the form alone would
-    ''' keep the process alive until the walk ends. End stops the process and every worker thread.
+    ''' The search thread started in StartSearch is a foreground thread, so closing the form alone
+    ''' would keep the process alive until the walk ends. End stops the process and every worker
+    ''' thread.
     ''' </summary>
     Private Sub Form1_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         End
@@ -193,7 +194,7 @@ Public Class Form1
         Return ListOfStrings
     End Function
     'Разделение на производителей и потребителей
-    Public Sub start1()
+    Public Sub StartSearch()
         Button1.Enabled = False
 
         break = False
@@ -238,7 +239,7 @@ Public Class Form1
                                                                          ' rows appear in the order they finish, not in path
                                                                          ' order.
                                                                          If Results.Length <> 0 Then
-                                                                             Dim worker As New Thread(AddressOf start2_forall) With {.IsBackground = True}
+                                                                             Dim worker As New Thread(AddressOf SearchBatch) With {.IsBackground = True}
                                                                              worker.Start(Results)
                                                                              workers.Add(worker)
                                                                          End If
@@ -270,15 +271,15 @@ Public Class Form1
     ''' according to its extension and adds a grid row when at least one word matches. An error in
     ''' one file skips only that file.
     ''' </summary>
-    Sub start2_forall(ByVal FoundFilesMask_ForAll)
+    Sub SearchBatch(ByVal batch)
         If break = True Then
             Button1.Invoke(New Action(Sub()
                                           Button1.Enabled = True
                                       End Sub))
             Thread.CurrentThread.Abort()
         End If
-        Dim rus As String = ""
-        For Each foundfile As String In FoundFilesMask_ForAll
+        Dim foundWords As String = ""
+        For Each foundfile As String In batch
             If break = True Then
                 Button1.Invoke(New Action(Sub()
                                               Button1.Enabled = True
@@ -289,10 +290,10 @@ Public Class Form1
                 Dim extension As String = System.IO.Path.GetExtension(foundfile)
                 Dim fileName As String = Path.GetFileNameWithoutExtension(foundfile)
                 Dim filepath As String = Path.GetFullPath(foundfile)
-                rus = ""
+                foundWords = ""
                 For Each w In FindTexts
                     If InStr(fileName.ToLower, w.ToLower) > 0 Then
-                        rus = rus & w & ","
+                        foundWords = foundWords & w & ","
                     End If
                 Next
                 ' Each FindText function returns "" when nothing matches or the read fails.
@@ -300,28 +301,28 @@ Public Class Form1
                 ' comma, then the marker, then the extracted text. Only the word list is kept
                 ' here, and the preview extracts the text again.
                 If extension.ToLower = ".odt" Or extension.ToLower = ".ods" Or extension.ToLower = ".docx" Or extension.ToLower = ".xlsx" Then
-                    rus = FindTextOdt(foundfile, extension.ToLower)
-                    Dim txtarr() As String = Split(rus, "<!^@!>")
-                    rus = txtarr(0)
+                    foundWords = FindTextOdt(foundfile, extension.ToLower)
+                    Dim txtarr() As String = Split(foundWords, "<!^@!>")
+                    foundWords = txtarr(0)
                 ElseIf extension.ToLower = ".rtf" Then
-                    rus = FindTextRTF(foundfile, extension.ToLower)
-                    Dim txtarr() As String = Split(rus, "<!^@!>")
-                    rus = txtarr(0)
+                    foundWords = FindTextRTF(foundfile, extension.ToLower)
+                    Dim txtarr() As String = Split(foundWords, "<!^@!>")
+                    foundWords = txtarr(0)
                 ElseIf extension.ToLower = ".xls" Or extension.ToLower = ".doc" Or extension.ToLower = ".txt" Then
-                    rus = FindTextdoc(foundfile, extension.ToLower)
-                    Dim txtarr() As String = Split(rus, "<!^@!>")
-                    rus = txtarr(0)
+                    foundWords = FindTextdoc(foundfile, extension.ToLower)
+                    Dim txtarr() As String = Split(foundWords, "<!^@!>")
+                    foundWords = txtarr(0)
                 End If
-                If rus <> "" Then
+                If foundWords <> "" Then
                     ' Drops the trailing comma: "cat,dog," becomes "cat,dog".
-                    rus = Mid(rus, 1, rus.Length - 1)
+                    foundWords = Mid(foundWords, 1, foundWords.Length - 1)
                     DataGridView1.Invoke(New Action(Sub()
                                                         ' Values are added by position and must follow the
                                                         ' designer column order: foundfile, texts, folder,
                                                         ' filedate, filesize. The "folder" column holds the
                                                         ' full path, and the context-menu actions and the
                                                         ' preview read it back by that name.
-                                                        DataGridView1.Rows.Add(fileName & extension, rus, filepath, File.GetLastWriteTime(foundfile), My.Computer.FileSystem.GetFileInfo(foundfile).Length)
+                                                        DataGridView1.Rows.Add(fileName & extension, foundWords, filepath, File.GetLastWriteTime(foundfile), My.Computer.FileSystem.GetFileInfo(foundfile).Length)
                                                     End Sub))
                 End If
             Catch ex As Exception
@@ -670,7 +671,7 @@ Public Class Form1
     Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
         DataGridView1.Rows.Clear()
         TextBox3.Text = ""
-        start1()
+        StartSearch()
     End Sub
 
     Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
